@@ -77,17 +77,17 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIRCReset.Click
+    Private Sub btnIRCReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIRCReset.Click
         HudaqEncReset(handleID, 0)
         ' Keeps the next speed step from seeing a jump from the old count to zero.
         oldtick = 0
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
+    Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
         trbPWMDuty.Value = 100
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
+    Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         trbPWMDuty.Value = 0
     End Sub
 
