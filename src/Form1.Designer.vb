@@ -36,7 +36,7 @@ Partial Class Form1
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.lblPWMDuty = New System.Windows.Forms.Label
-        Me.lblPQMFrequency = New System.Windows.Forms.Label
+        Me.lblPWMFrequency = New System.Windows.Forms.Label
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.rbtClockWise = New System.Windows.Forms.RadioButton
         Me.rbtCounterClockWise = New System.Windows.Forms.RadioButton
@@ -152,7 +152,7 @@ Partial Class Form1
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.lblPWMDuty)
-        Me.GroupBox1.Controls.Add(Me.lblPQMFrequency)
+        Me.GroupBox1.Controls.Add(Me.lblPWMFrequency)
         Me.GroupBox1.Controls.Add(Me.trbPWMFrequency)
         Me.GroupBox1.Controls.Add(Me.trbPWMDuty)
         Me.GroupBox1.Location = New System.Drawing.Point(33, 95)
@@ -171,15 +171,15 @@ Partial Class Form1
         Me.lblPWMDuty.TabIndex = 8
         Me.lblPWMDuty.Text = "Duty: 0"
         '
-        'lblPQMFrequency
+        'lblPWMFrequency
         '
-        Me.lblPQMFrequency.AutoSize = True
-        Me.lblPQMFrequency.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.lblPQMFrequency.Location = New System.Drawing.Point(16, 16)
-        Me.lblPQMFrequency.Name = "lblPQMFrequency"
-        Me.lblPQMFrequency.Size = New System.Drawing.Size(69, 13)
-        Me.lblPQMFrequency.TabIndex = 7
-        Me.lblPQMFrequency.Text = "Frequency: 0"
+        Me.lblPWMFrequency.AutoSize = True
+        Me.lblPWMFrequency.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblPWMFrequency.Location = New System.Drawing.Point(16, 16)
+        Me.lblPWMFrequency.Name = "lblPWMFrequency"
+        Me.lblPWMFrequency.Size = New System.Drawing.Size(69, 13)
+        Me.lblPWMFrequency.TabIndex = 7
+        Me.lblPWMFrequency.Text = "Frequency: 0"
         '
         'rbtClockWise
         '
@@ -267,7 +267,7 @@ Partial Class Form1
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents lblPQMFrequency As System.Windows.Forms.Label
+    Friend WithEvents lblPWMFrequency As System.Windows.Forms.Label
     Friend WithEvents lblPWMDuty As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents rbtClockWise As System.Windows.Forms.RadioButton

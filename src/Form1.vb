@@ -16,7 +16,7 @@ Public Class Form1
     Dim handleID As UInteger
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ToolTip1.SetToolTip(lblPQMFrequency, "Resset frequency to 1000Hz")
+        ToolTip1.SetToolTip(lblPWMFrequency, "Resset frequency to 1000Hz")
         ToolTip1.ShowAlways = True
         ToolTip1.ReshowDelay = 1000
         handleID = HudaqOpenDevice("MF624", 1, 0)
@@ -123,14 +123,14 @@ Public Class Form1
     End Sub
 
     Private Sub trbPWMFrequency_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trbPWMFrequency.ValueChanged
-        lblPQMFrequency.Text = "Frequency: " & trbPWMFrequency.Value
+        lblPWMFrequency.Text = "Frequency: " & trbPWMFrequency.Value
     End Sub
 
     Private Sub trbPWMDuty_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trbPWMDuty.ValueChanged
         lblPWMDuty.Text = "Duty: " & (trbPWMDuty.Value / 100)
     End Sub
 
-    Private Sub lblPQMFrequency_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPQMFrequency.Click
+    Private Sub lblPWMFrequency_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPWMFrequency.Click
         trbPWMFrequency.Value = 1000
     End Sub
 

@@ -32,7 +32,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub StartUpShowsFrequency1000AndDuty0()
         Using form = Open()
-            Assert.Equal("Frequency: 1000", Find(Of Label)(form, "lblPQMFrequency").Text)
+            Assert.Equal("Frequency: 1000", Find(Of Label)(form, "lblPWMFrequency").Text)
             Assert.Equal("Duty: 0", Find(Of Label)(form, "lblPWMDuty").Text)
         End Using
     End Sub
@@ -112,7 +112,7 @@ Public Class Form1Tests
     Public Sub FrequencyTrackbarUpdatesItsLabelAndTheLabelResetsIt()
         Using form = Open()
             Find(Of TrackBar)(form, "trbPWMFrequency").Value = 2500
-            Dim label = Find(Of Label)(form, "lblPQMFrequency")
+            Dim label = Find(Of Label)(form, "lblPWMFrequency")
             Assert.Equal("Frequency: 2500", label.Text)
             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(label, {EventArgs.Empty})
             Assert.Equal("Frequency: 1000", label.Text)
@@ -143,7 +143,7 @@ Public Class Form1Tests
     Public Sub DemoPlaysTheMelodyAndEndsAt1000HzDuty0()
         Using form = Open()
             Dim demo = Find(Of Button)(form, "btnDemo")
-            Dim label = Find(Of Label)(form, "lblPQMFrequency")
+            Dim label = Find(Of Label)(form, "lblPWMFrequency")
             demo.PerformClick()
             Assert.False(demo.Enabled)
             Dim notes As New List(Of String)
