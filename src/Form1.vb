@@ -12,7 +12,7 @@ Public Class Form1
     Dim AnalogInput0 As Double = 0
     Dim IRCInput As Double = 0
     Dim note_played As Boolean = False
-    Dim oldtick As Double
+    Dim oldIRCValue As Double
     Dim handleID As UInteger
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -32,36 +32,36 @@ Public Class Form1
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Static last_IRCValue As Double = 0
-        Dim temp As Double = 0
+        Static last_IRCSpeed As Double = 0
+        Dim IRCSpeed As Double = 0
         ' The count is negated, so the displayed count, the speed and the dial all use this
         ' inverted sign.
         Dim IRCValue As Double = -HudaqEncRead(handleID, 0)
-        Static lastoldtick As Double
+        Static lastTick As Double
         Static maxIRCSpeed As Double
 
         Dim tick As Double = DateAndTime.Timer
-        ' oldtick and lastoldtick hold the previous count and time in seconds. Counts per second
+        ' oldIRCValue and lastTick hold the previous count and time in seconds. Counts per second
         ' times 60/64: 128 counts in 0.02 s gives 6400/s, shown as 6000.
-        temp = (IRCValue - oldtick) / (tick - lastoldtick)
-        temp *= 60
-        temp /= 64
-        oldtick = IRCValue
-        lastoldtick = tick
+        IRCSpeed = (IRCValue - oldIRCValue) / (tick - lastTick)
+        IRCSpeed *= 60
+        IRCSpeed /= 64
+        oldIRCValue = IRCValue
+        lastTick = tick
 
-        IRCInput = temp
+        IRCInput = IRCSpeed
 
         ' The label only changes when the new speed differs from the shown one by more than 100,
         ' which keeps it from flickering every 20 ms tick.
-        If Math.Abs(last_IRCValue - temp) > 100 Then
-            lblIRCSpeed.Text = temp
+        If Math.Abs(last_IRCSpeed - IRCSpeed) > 100 Then
+            lblIRCSpeed.Text = IRCSpeed
         End If
         ' The comparison base is read back from the label, so it is the last displayed value, not
         ' the last computed one.
-        last_IRCValue = lblIRCSpeed.Text
+        last_IRCSpeed = lblIRCSpeed.Text
 
-        If Math.Abs(temp) > maxIRCSpeed Then
-            maxIRCSpeed = Math.Abs(temp)
+        If Math.Abs(IRCSpeed) > maxIRCSpeed Then
+            maxIRCSpeed = Math.Abs(IRCSpeed)
         End If
 
         Label5.Text = maxIRCSpeed
@@ -80,7 +80,7 @@ Public Class Form1
     Private Sub btnIRCReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIRCReset.Click
         HudaqEncReset(handleID, 0)
         ' Keeps the next speed step from seeing a jump from the old count to zero.
-        oldtick = 0
+        oldIRCValue = 0
     End Sub
 
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
