@@ -152,8 +152,6 @@ Public Class Form1
         BackgroundWorker1.RunWorkerAsync()
     End Sub
 
-#Region "Given code"
-
 #Region "Backgroundworker"
     Public Sub nota(ByVal frequence As Integer, ByVal duration As Single)
 
@@ -220,8 +218,6 @@ Public Class Form1
         btnDemo.Enabled = True
 
     End Sub
-#End Region
-
 #End Region
 
 End Class
