@@ -6,7 +6,7 @@ Public Class Form1
     Declare Function HudaqPWMWrite Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal channel As UInteger, ByVal frequency As Double, ByVal duty As Double) As UInteger
     Declare Sub HudaqDOWrite Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal channel As UInteger, ByVal value As UInteger)
     Declare Sub HudaqDOWriteBit Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal channel As UInteger, ByVal bit As UInteger, ByVal value As Integer)
-    Declare Function HudaqDIReadBit Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal chanel As UInteger, ByVal bit As UInteger) As Integer
+    Declare Function HudaqDIReadBit Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal channel As UInteger, ByVal bit As UInteger) As Integer
     Declare Function HudaqAIRead Lib "hudaqlib.dll" (ByVal handle As UInteger, ByVal channel As UInteger) As Double
 
     Dim AnalogInput0 As Double = 0
